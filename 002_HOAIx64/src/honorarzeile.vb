@@ -1,9 +1,7 @@
 Option Strict On
 Option Explicit On
 <System.Runtime.InteropServices.ComVisible(True), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- Microsoft.VisualBasic.ComClass(honorarzeile.ClassId, honorarzeile.InterfaceId, honorarzeile.EventsId), _
- System.Runtime.InteropServices.Guid("a2127ee3-657a-485a-a89b-f32350cffaec")> _
+ Microsoft.VisualBasic.ComClass(honorarzeile.ClassId, honorarzeile.InterfaceId, honorarzeile.EventsId)> _
 Public Class honorarzeile
 #Region "COM GUIDs"
     ' Diese GUIDs stellen die COM-Identität der Klasse 

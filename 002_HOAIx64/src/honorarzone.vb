@@ -1,9 +1,7 @@
 Option Strict On
 Option Explicit On 
 <System.Runtime.InteropServices.ComVisible(True), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- Microsoft.VisualBasic.ComClass(honorarzone.ClassId, honorarzone.InterfaceId, honorarzone.EventsId), _
- System.Runtime.InteropServices.Guid("0493904e-f85a-4053-9f62-9f26a08d63cc")> _
+ Microsoft.VisualBasic.ComClass(honorarzone.ClassId, honorarzone.InterfaceId, honorarzone.EventsId)> _
 Public Class honorarzone
 
 #Region "COM GUIDs"

@@ -1,9 +1,7 @@
 Option Strict On
 Option Explicit On
 <System.Runtime.InteropServices.ComVisible(True), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- Microsoft.VisualBasic.ComClass(leistungsphase.ClassId, leistungsphase.InterfaceId, leistungsphase.EventsId), _
- System.Runtime.InteropServices.Guid("383a5eec-b654-4897-827d-632a75e3ad02")> _
+ Microsoft.VisualBasic.ComClass(leistungsphase.ClassId, leistungsphase.InterfaceId, leistungsphase.EventsId)> _
 Public Class leistungsphase
 
 #Region "COM GUIDs"
