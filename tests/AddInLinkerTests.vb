@@ -49,4 +49,42 @@ Public Class AddInLinkerTests
         Assert.StartsWith("Das AddIn ist nicht installiert.", window.txtFunktionen.Text)
         window.Hide()
     End Sub
+
+    <Fact>
+    Public Sub ActivationCopiesTheAddInAndInstallsIt()
+        Dim window = OpenWindow()
+        Using answerer As New DialogAnswerer
+            Click(window, "Add-In aktivieren")
+            Assert.StartsWith("Das Add-In wurde automatisch eingebunden.", answerer.Messages.Single())
+        End Using
+        Assert.True(File.Exists(Path.Combine(mLibrary, "honorarXLA.xla")))
+        Assert.Equal("OK", window.txtStatusLIB.Text)
+        Assert.Equal("OK", window.txtAktiviert.Text)
+        Assert.StartsWith("Das AddIn ist installiert.", window.txtFunktionen.Text)
+        window.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub DeactivationRemovesTheCopyAndFailsWhenNothingIsLeft()
+        Dim window = OpenWindow()
+        Using answerer As New DialogAnswerer
+            Click(window, "Add-In aktivieren")
+            Click(window, "Add-In deaktivieren")
+            Assert.StartsWith("Das Add-In wurde erfolgreich deaktiviert.", answerer.Messages(1))
+            Assert.False(File.Exists(Path.Combine(mLibrary, "honorarXLA.xla")))
+            Assert.Equal("AddIn nicht gefunden", window.txtAktiviert.Text)
+            Click(window, "Add-In deaktivieren")
+            Assert.Equal("Fehler beim deaktivieren des AddIns", answerer.Messages(2))
+        End Using
+        window.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub WithoutARegisteredFolderTheSourceIsNotInstalled()
+        Registry.CurrentUser.CreateSubKey(SetupKey).DeleteValue("AddInUserPath")
+        Dim window = OpenWindow()
+        Assert.Equal("nicht installiert ?", window.txtSource.Text)
+        Assert.Equal("nicht installiert ?", window.txtStatusXLA.Text)
+        window.Hide()
+    End Sub
 End Class
