@@ -623,17 +623,17 @@ Public Class honorartafel
             Return mHonorarzeilenAHOi
         End Get
         Set(ByVal value As List(Of honorarzeile))
-            mHonorarzeilenAHOh = value
+            mHonorarzeilenAHOi = value
         End Set
     End Property
     Private mHonorarzeilenAHOh As New List(Of honorarzeile)
     <ComVisible(False)> _
     Public Property HonorarzeilenAHOh() As List(Of honorarzeile)
         Get
-            Return mHonorarzeilenAHOi
+            Return mHonorarzeilenAHOh
         End Get
         Set(ByVal value As List(Of honorarzeile))
-            mHonorarzeilenAHOi = value
+            mHonorarzeilenAHOh = value
         End Set
     End Property
     Private mHonorarzeilenHIVKom As New List(Of honorarzeile)
