@@ -25,12 +25,21 @@ Public Class HonorartafelTests
         Return t
     End Function
 
-    ' The weights of HOAI 2013 table 8: 2 + 7 + 15 + 3 + 25 + 10 + 4 + 32 + 2.
     Private Shared Sub Phasen(ByVal t As honorartafel, ByVal ParamArray bewertungen() As Double)
         For Each bewertung In bewertungen
             t.Leistungsphasen.Add(New leistungsphase("LPH", bewertung, bewertung))
         Next
     End Sub
+
+    ' Input 30,000 in zone II at half the span: a Grundhonorar of 4,400.
+    Private Shared Function Berechnet(ByVal ausgabe As Short, ByVal ParamArray bewertungen() As Double) As honorartafel
+        Dim t = Tafel(ausgabe)
+        Phasen(t, bewertungen)
+        t.Eingangsangabe = 30000
+        t.Zone = 1
+        t.Honorarsatz = 0.5
+        Return t
+    End Function
 
     <Fact>
     Public Sub InterpolatesTheFeeSpanInsideASegment()
@@ -99,11 +108,7 @@ Public Class HonorartafelTests
 
     <Fact>
     Public Sub PhasesWeightTheFee()
-        Dim t = Tafel(8)
-        Phasen(t, 3, 7, 11, 6, 25)
-        t.Eingangsangabe = 30000
-        t.ZoneXLA = "2"
-        t.Honorarsatz = 0.5
+        Dim t = Berechnet(8, 3, 7, 11, 6, 25)
         Assert.Equal(52, t.Gesamtbewertung)
         Assert.Equal(52, t.LeistungsphasenGesamtbewertung)
         Assert.Equal(2288, t.GrundhonorarBewertet)
@@ -147,11 +152,7 @@ Public Class HonorartafelTests
 
     <Fact>
     Public Sub SurchargesAndReductionsAddUp()
-        Dim t = Tafel(8)
-        Phasen(t, 2, 7, 15, 3, 25, 10, 4, 32, 2)
-        t.Eingangsangabe = 30000
-        t.Zone = 1
-        t.Honorarsatz = 0.5
+        Dim t = Berechnet(8, 2, 7, 15, 3, 25, 10, 4, 32, 2)
         t.Umbau = True
         t.UmbauUser = 0.2
         t.WiederholungUser = -0.5
@@ -164,11 +165,7 @@ Public Class HonorartafelTests
 
     <Fact>
     Public Sub WiederholungenSumPhases0To6BeforeEdition2013AndWarnOnlyWhereNotProvided()
-        Dim t = Tafel(7)
-        Phasen(t, 2, 7, 15, 3, 25, 10, 4, 32, 2)
-        t.Eingangsangabe = 30000
-        t.Zone = 1
-        t.Honorarsatz = 0.5
+        Dim t = Berechnet(7, 2, 7, 15, 3, 25, 10, 4, 32, 2)
         t.WiederholungUser = -0.5
         Assert.Equal(-4400 * 66 / 200, t.WiederholungHonorar, 6)
         Using answerer As New DialogAnswerer
