@@ -61,6 +61,8 @@ Public Class HonorartafelTests
         t.InterPolAufNull = True
         Assert.Equal(1200, t.HonorarMindestsatz, 6)
         Assert.Equal(1400, t.HonorarHoechstsatz, 6)
+        t.FortschreibungGewaehlt = 1
+        Assert.Equal(1200, t.HonorarMindestsatz, 6)
         t.InterPolAufNull = False
         Assert.Equal(1500, t.HonorarMindestsatz, 6)
         Assert.Equal(1700, t.HonorarHoechstsatz, 6)
@@ -104,6 +106,14 @@ Public Class HonorartafelTests
         Assert.Equal(4400 / 1.95583, t.Grundhonorar, 6)
         Assert.Equal(" €", t.Waehrung)
         Assert.Equal(" €", t.Eingangseinheit)
+        ' The range check compares the input converted to DM: 20,000 € inside, 30,000 € above.
+        t.ShowMessages = True
+        Using answerer As New DialogAnswerer
+            t.Eingangsangabe = 20000
+            Assert.Empty(answerer.Messages)
+            t.Eingangsangabe = 30000
+            Assert.Single(answerer.Messages)
+        End Using
     End Sub
 
     <Fact>
@@ -231,9 +241,11 @@ Public Class HonorartafelTests
     Public Sub AnInputOutsideTheTableIsRefused()
         Dim t = Tafel(8)
         Using answerer As New DialogAnswerer
-            Assert.Throws(Of InvalidCastException)(Sub() t.Eingangsangabe = 60000)
+            t.Eingangsangabe = 60000
             Assert.StartsWith("Der Eingangswert liegt außerhalb der Honorartafel.", answerer.Messages.Single())
         End Using
+        Assert.Equal(0, t.Eingangsangabe)
+        Assert.Equal(0, t.Grundhonorar)
     End Sub
 
     <Fact>
@@ -245,11 +257,12 @@ Public Class HonorartafelTests
         t2013.ZoneXLA = "III"
         Assert.Equal(2, t2013.Zone)
         Using answerer As New DialogAnswerer
-            Assert.Throws(Of InvalidCastException)(Sub() t.ZoneXLA = "III")
-            Assert.Throws(Of InvalidCastException)(Sub() t2013.ZoneXLA = "IV")
+            t.ZoneXLA = "III"
+            t2013.ZoneXLA = "IV"
             Assert.Contains("N für Normalstufe", answerer.Messages(0))
             Assert.Contains("Honorarzonen 1-3 möglich", answerer.Messages(1))
         End Using
+        Assert.True(t.Zone = 0 And t.ZoneXLA = "" And t2013.Zone = 0 And t2013.ZoneXLA = "")
     End Sub
 
     <Fact>

@@ -35,6 +35,7 @@ Public Class MyXLApp
             ' The value is read fresh from the registry on every access. A missing value compares
             ' equal to "" in the checks below.
             sSourcePath = kUserSoftware.GetValue("AddInUserPath")
+            kUserSoftware.Close()
         End Get
     End Property
     Public ReadOnly Property sSourceFilePath() As String

@@ -953,7 +953,8 @@ Public Class honorartafel
                         MsgBox("Die Angegebene Honorarzone ist ungültig." & vbNewLine & _
                                "Geben Sie bitte N für Normalstufe oder S für Schwierigkeitsstufe an", _
                                MsgBoxStyle.Exclamation, "HOAI-HonorarXLA")
-                        Zone = CShort("")
+                        mZoneXLA = ""
+                        Zone = 0
                         Exit Property
                 End Select
 
@@ -975,7 +976,8 @@ Public Class honorartafel
                         MsgBox("Die Angegebene Honorarzone ist ungültig." & vbNewLine & _
                            "Für die angegebene Honorartafel sind die Honorarzonen 1-" & Zonen.Count & " möglich", _
                            MsgBoxStyle.Exclamation, "HOAI-HonorarXLA")
-                        Zone = CShort("")
+                        mZoneXLA = ""
+                        Zone = 0
                         Exit Property
                 End Select
                 ' A valid numeral can still exceed the zones of this table, for example IV on a
@@ -984,7 +986,8 @@ Public Class honorartafel
                     MsgBox("Die Angegebene Honorarzone ist ungültig." & vbNewLine & _
                            "Für die angegebene Honorartafel sind die Honorarzonen 1-" & Zonen.Count & " möglich", _
                            MsgBoxStyle.Exclamation, "HOAI-HonorarXLA")
-                    Zone = CShort("")
+                    mZoneXLA = ""
+                    Zone = 0
                     Exit Property
                 End If
 
@@ -1484,7 +1487,7 @@ Public Class honorartafel
                         ' inside this block, so either bound shows the message.
                         If HOAIUnterschritten Or HOAIUeberschritten And ShowMessages = True Then
                             MsgBox(lInfoText, MsgBoxStyle.Exclamation, "HOAI-HonorarXLA")
-                            mEingangsangabe = CDbl("")
+                            mEingangsangabe = 0
                             Exit Property
                         End If
                     Case 7
@@ -1494,7 +1497,7 @@ Public Class honorartafel
                                     "zwischen " & Format(Honorarzeilen2009(0).Spalte0, "#,##0.00") & Eingangseinheit & " und " & Format(Honorarzeilen2009(Honorarzeilen2009.Count - 1).Spalte0, "#,##0.00") & Eingangseinheit & " liegen."
                         If HOAIUnterschritten Or HOAIUeberschritten And ShowMessages = True Then
                             MsgBox(lInfoText, MsgBoxStyle.Exclamation, "HOAI-HonorarXLA")
-                            mEingangsangabe = CDbl("")
+                            mEingangsangabe = 0
                             Exit Property
                         End If
                     Case 6
@@ -1504,7 +1507,7 @@ Public Class honorartafel
                                      "zwischen " & Format(Honorarzeilen2002(0).Spalte0, "#,##0.00") & Eingangseinheit & " und " & Format(Honorarzeilen2002(Honorarzeilen2002.Count - 1).Spalte0, "#,##0.00") & Eingangseinheit & " liegen."
                         If HOAIUnterschritten Or HOAIUeberschritten And ShowMessages = True Then
                             MsgBox(lInfoText, MsgBoxStyle.Exclamation, "HOAI-HonorarXLA")
-                            mEingangsangabe = CDbl("")
+                            mEingangsangabe = 0
                             Exit Property
                         End If
                     Case 5
@@ -1514,7 +1517,7 @@ Public Class honorartafel
                                     "zwischen " & Format(Honorarzeilen1996(0).Spalte0, "#,##0.00") & Eingangseinheit & " und " & Format(Honorarzeilen1996(Honorarzeilen1996.Count - 1).Spalte0, "#,##0.00") & Eingangseinheit & " liegen."
                         If HOAIUnterschritten Or HOAIUeberschritten And ShowMessages = True Then
                             MsgBox(lInfoText, MsgBoxStyle.Exclamation, "HOAI-HonorarXLA")
-                            mEingangsangabe = CDbl("")
+                            mEingangsangabe = 0
                             Exit Property
                         End If
                     Case 4
@@ -1524,7 +1527,7 @@ Public Class honorartafel
                                     "zwischen " & Format(Honorarzeilen1991(0).Spalte0, "#,##0.00") & Eingangseinheit & " und " & Format(Honorarzeilen1991(Honorarzeilen1991.Count - 1).Spalte0, "#,##0.00") & Eingangseinheit & " liegen."
                         If HOAIUnterschritten Or HOAIUeberschritten And ShowMessages = True Then
                             MsgBox(lInfoText, MsgBoxStyle.Exclamation, "HOAI-HonorarXLA")
-                            mEingangsangabe = CDbl("")
+                            mEingangsangabe = 0
                             Exit Property
                         End If
 
@@ -1800,38 +1803,32 @@ Public Class honorartafel
             Select Case AusgabeGewaehlt
                 Case 8
                     Select Case FortschreibungGewaehlt
-                        Case 0
+                        Case 0, 1
                             If HOAIUnterschritten And InterPolAufNull Then   ' Wert für Interpolation 
                                 ObererEingangswert = 0
                             Else
                                 ObererEingangswert = Honorarzeilen2013(ObererZeilenIndex).Spalte0
                             End If
-                        Case 1
-                            ObererEingangswert = Honorarzeilen2013(ObererZeilenIndex).Spalte0
                     End Select
                 Case 7
                     Select Case FortschreibungGewaehlt
-                        Case 0
+                        Case 0, 1
                             If HOAIUnterschritten And InterPolAufNull Then   ' Wert für Interpolation 
                                 ObererEingangswert = 0
                             Else
                                 ObererEingangswert = Honorarzeilen2009(ObererZeilenIndex).Spalte0
                             End If
-                        Case 1
-                            ObererEingangswert = Honorarzeilen2009(ObererZeilenIndex).Spalte0
                         Case 2
                             ObererEingangswert = Honorarzeilen2009RifT(ObererZeilenIndex).Spalte0
                     End Select
                 Case 6
                     Select Case FortschreibungGewaehlt
-                        Case 0
+                        Case 0, 1
                             If HOAIUnterschritten And InterPolAufNull Then   ' Wert für Interpolation 
                                 ObererEingangswert = 0
                             Else
                                 ObererEingangswert = Honorarzeilen2002(ObererZeilenIndex).Spalte0
                             End If
-                        Case 1
-                            ObererEingangswert = Honorarzeilen2002(ObererZeilenIndex).Spalte0
                         Case 2
                             ObererEingangswert = HonorarzeilenRifT(ObererZeilenIndex).Spalte0
                         Case 3
@@ -2163,9 +2160,17 @@ Public Class honorartafel
                     Case 6
                         If Eingangsangabe < Honorarzeilen2002(0).Spalte0 Then HOAIUnterschritten = True
                     Case 5
-                        If Eingangsangabe < Honorarzeilen1996(0).Spalte0 Then HOAIUnterschritten = True
+                        If EuroStattDM = True Then
+                            If EingangsAngabeWaehrung < Honorarzeilen1996(0).Spalte0 Then HOAIUnterschritten = True
+                        Else
+                            If Eingangsangabe < Honorarzeilen1996(0).Spalte0 Then HOAIUnterschritten = True
+                        End If
                     Case 4
-                        If Eingangsangabe < Honorarzeilen1991(0).Spalte0 Then HOAIUnterschritten = True
+                        If EuroStattDM = True Then
+                            If EingangsAngabeWaehrung < Honorarzeilen1991(0).Spalte0 Then HOAIUnterschritten = True
+                        Else
+                            If Eingangsangabe < Honorarzeilen1991(0).Spalte0 Then HOAIUnterschritten = True
+                        End If
                 End Select
             End If
         End Get
@@ -2186,9 +2191,17 @@ Public Class honorartafel
                     Case 6
                         If Eingangsangabe > Honorarzeilen2002(Honorarzeilen2002.Count - 1).Spalte0 Then HOAIUeberschritten = True
                     Case 5
-                        If Eingangsangabe > Honorarzeilen1996(Honorarzeilen1996.Count - 1).Spalte0 Then HOAIUeberschritten = True
+                        If EuroStattDM = True Then
+                            If EingangsAngabeWaehrung > Honorarzeilen1996(Honorarzeilen1996.Count - 1).Spalte0 Then HOAIUeberschritten = True
+                        Else
+                            If Eingangsangabe > Honorarzeilen1996(Honorarzeilen1996.Count - 1).Spalte0 Then HOAIUeberschritten = True
+                        End If
                     Case 4
-                        If Eingangsangabe > Honorarzeilen1991(Honorarzeilen1991.Count - 1).Spalte0 Then HOAIUeberschritten = True
+                        If EuroStattDM = True Then
+                            If EingangsAngabeWaehrung > Honorarzeilen1991(Honorarzeilen1991.Count - 1).Spalte0 Then HOAIUeberschritten = True
+                        Else
+                            If Eingangsangabe > Honorarzeilen1991(Honorarzeilen1991.Count - 1).Spalte0 Then HOAIUeberschritten = True
+                        End If
                 End Select
             End If
         End Get
