@@ -80,6 +80,20 @@ Public Class AddInLinkerTests
     End Sub
 
     <Fact>
+    Public Sub DeactivationKeepsTheAddInWhenTheLibraryIsTheRegisteredFolder()
+        Registry.CurrentUser.CreateSubKey(SetupKey).SetValue("AddInUserPath", mLibrary & "\")
+        Directory.CreateDirectory(mLibrary)
+        File.Copy("honorarXLA.xla", Path.Combine(mLibrary, "honorarXLA.xla"))
+        Dim window = OpenWindow()
+        Using answerer As New DialogAnswerer
+            Click(window, "Add-In deaktivieren")
+            Assert.StartsWith("Das Add-In wurde erfolgreich deaktiviert.", answerer.Messages.Single())
+        End Using
+        Assert.True(File.Exists(Path.Combine(mLibrary, "honorarXLA.xla")))
+        window.Hide()
+    End Sub
+
+    <Fact>
     Public Sub WithoutARegisteredFolderTheSourceIsNotInstalled()
         Registry.CurrentUser.CreateSubKey(SetupKey).DeleteValue("AddInUserPath")
         Dim window = OpenWindow()

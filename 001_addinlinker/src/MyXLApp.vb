@@ -136,8 +136,8 @@ Public Class MyXLApp
         Try
             xlApp.AddIns("HOAI-Funktionen").Installed = False
             ' When the source folder is the library folder, the file there is the installed
-            ' original and is kept.
-            If Me.sSourcePath <> LibraryPath Then
+            ' original and is kept. The registered folder ends in a backslash, LibraryPath does not.
+            If Me.sSourcePath <> LibraryPath & "\" Then
                 If File.Exists(LibraryPath & "\" & "honorarXLA.xla") Then
                     Kill(LibraryPath & "\" & "honorarXLA.xla")
                 Else
