@@ -48,7 +48,7 @@ Partial Class frmAddInLinker
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.cmdDeinstallieren = New System.Windows.Forms.Button()
         Me.StatusStrip1.SuspendLayout()
         Me.Frame3.SuspendLayout()
         Me.Frame2.SuspendLayout()
@@ -390,21 +390,21 @@ Partial Class frmAddInLinker
         Me.Label1.TabIndex = 2
         Me.Label1.Text = "Version:"
         '
-        'Button1
+        'cmdDeinstallieren
         '
-        Me.Button1.Location = New System.Drawing.Point(371, 340)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(116, 28)
-        Me.Button1.TabIndex = 31
-        Me.Button1.Text = "Add-In deaktivieren"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.cmdDeinstallieren.Location = New System.Drawing.Point(371, 340)
+        Me.cmdDeinstallieren.Name = "cmdDeinstallieren"
+        Me.cmdDeinstallieren.Size = New System.Drawing.Size(116, 28)
+        Me.cmdDeinstallieren.TabIndex = 31
+        Me.cmdDeinstallieren.Text = "Add-In deaktivieren"
+        Me.cmdDeinstallieren.UseVisualStyleBackColor = True
         '
         'frmAddInLinker
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(581, 403)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.cmdDeinstallieren)
         Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.cmdOK)
         Me.Controls.Add(Me.cmdInstallieren)
@@ -453,6 +453,6 @@ Partial Class frmAddInLinker
     Public WithEvents Label1 As System.Windows.Forms.Label
     Public WithEvents txtStatusLIB As System.Windows.Forms.TextBox
     Public WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents cmdDeinstallieren As System.Windows.Forms.Button
 
 End Class

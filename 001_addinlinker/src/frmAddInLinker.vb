@@ -68,7 +68,7 @@ Public Class frmAddInLinker
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub cmdDeinstallieren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeinstallieren.Click
 
         Dim fApp As New MyXLApp
 
