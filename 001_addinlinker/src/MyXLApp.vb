@@ -81,7 +81,6 @@ Public Class MyXLApp
     End Property
     Public ReadOnly Property XLAistAktiviert() As String
         Get
-            Dim lError As Exception
             Try
                 ' The add-in is looked up by the name "HOAI-Funktionen", not by its file name. An
                 ' unknown name throws, and the Catch reports it as not found.
@@ -91,7 +90,7 @@ Public Class MyXLApp
                 Else
                     XLAistAktiviert = "AddIn nicht aktiviert"
                 End If
-            Catch lError
+            Catch ex As Exception
                 XLAistAktiviert = "AddIn nicht gefunden"
             End Try
 
