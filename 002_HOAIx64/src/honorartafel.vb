@@ -1916,9 +1916,9 @@ Public Class honorartafel
             ' fractions, like UmbauUser.
             Select Case AusgabeGewaehlt
                 Case 8
-                    UmbausatzMin = CInt(0)
+                    UmbausatzMin = 0
                 Case 7
-                    UmbausatzMin = CInt(0)
+                    UmbausatzMin = 0
                 Case Else
                     Select Case Tafelindex
                         Case 1      'Gebäude
@@ -1930,7 +1930,7 @@ Public Class honorartafel
                         Case 11, 12, 13, 14 'Verkehrsanlagen
                             UmbausatzMin = 0.2 ' 20% Verkehrsanlagen HOAI 2002
                         Case Else
-                            UmbausatzMin = CInt(0)
+                            UmbausatzMin = 0
                     End Select
             End Select
         End Get
@@ -1960,7 +1960,7 @@ Public Class honorartafel
                         Case 12, 13
                             UmbausatzMax = 0.5 ' 50% HOAI 2013
                         Case Else
-                            UmbausatzMax = CInt(100)
+                            UmbausatzMax = 100
                     End Select
 
                 Case 7
@@ -1981,7 +1981,7 @@ Public Class honorartafel
                         Case 13, 14
                             UmbausatzMax = 0.5
                         Case Else
-                            UmbausatzMax = CInt(100)
+                            UmbausatzMax = 100
                     End Select
             End Select
         End Get
@@ -2062,7 +2062,7 @@ Public Class honorartafel
     ' WiederholungsatzMax
     Public ReadOnly Property WiederholungSatzMax()
         Get
-            WiederholungSatzMax = CInt(0)
+            WiederholungSatzMax = 0
         End Get
     End Property
 
@@ -2109,7 +2109,7 @@ Public Class honorartafel
     ' Berechnung des Honorar-Zuschlages
     Public ReadOnly Property Erhoehung() As Double
         Get
-            Erhoehung = CDbl(UmbauHonorar + WiederholungHonorar)
+            Erhoehung = UmbauHonorar + WiederholungHonorar
         End Get
     End Property
 
@@ -2132,12 +2132,12 @@ Public Class honorartafel
             ' leading space lets the text be appended directly to a formatted number.
             Select Case AusgabeGewaehlt
                 Case Is >= 6
-                    Waehrung = CStr(" €")
+                    Waehrung = " €"
                 Case Else
                     If EuroStattDM = True Then
-                        Waehrung = CStr(" €")
+                        Waehrung = " €"
                     Else
-                        Waehrung = CStr(" DM")
+                        Waehrung = " DM"
                     End If
             End Select
         End Get
@@ -2345,7 +2345,6 @@ Public Class honorartafel
             EuroStattDM = mEuroStattDM
         End Get
         Set(ByVal Value As Boolean)
-            Dim mTrue As Boolean = True
             ' Converts only on a real change, so repeated assignments of the same value do not
             ' convert the input twice.
             If Value <> mEuroStattDM Then
@@ -2361,7 +2360,7 @@ Public Class honorartafel
                             If Tafelindex < 3 Or Tafelindex > 9 Then
                                 Eingangsangabe = Eingangsangabe * 1.95583
                             End If
-                        Case mTrue
+                        Case True
                             ' Umrechnung von D-Mark in Euro
                             If Tafelindex < 3 Or Tafelindex > 9 Then
                                 Eingangsangabe = Eingangsangabe / 1.95583
