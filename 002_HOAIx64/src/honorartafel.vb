@@ -494,9 +494,9 @@ Public Class honorartafel
         Get
             Return mLeistungsbildSub1
         End Get
-        Set(ByVal kLeistungsbildSub As String)
+        Set(ByVal kLeistungsbildSub1 As String)
 
-            mLeistungsbildSub1 = kLeistungsbildSub
+            mLeistungsbildSub1 = kLeistungsbildSub1
         End Set
     End Property
     '' LeistungsbildSub2
@@ -506,9 +506,9 @@ Public Class honorartafel
         Get
             Return mLeistungsbildSub2
         End Get
-        Set(ByVal kLeistungsbildSub As String)
+        Set(ByVal kLeistungsbildSub2 As String)
 
-            mLeistungsbildSub2 = kLeistungsbildSub
+            mLeistungsbildSub2 = kLeistungsbildSub2
         End Set
     End Property
     '' Leistungsphasen
@@ -530,11 +530,11 @@ Public Class honorartafel
         Get
             ' Same sum as Gesamtbewertung. An empty list gives 0, and the default weight sets
             ' total 100.
-            Dim myint As Double = 0
+            Dim summe As Double = 0
             For Each tmpPhase As leistungsphase In Leistungsphasen
-                myint += tmpPhase.Bewertung
+                summe += tmpPhase.Bewertung
             Next tmpPhase
-            LeistungsphasenGesamtbewertung = myint
+            LeistungsphasenGesamtbewertung = summe
         End Get
     End Property
 
@@ -568,8 +568,8 @@ Public Class honorartafel
         Get
             Return mHonorarzeilen2009RifT
         End Get
-        Set(ByVal kHonorarzeilen2009 As List(Of honorarzeile))
-            mHonorarzeilen2009RifT = kHonorarzeilen2009
+        Set(ByVal kHonorarzeilen2009RifT As List(Of honorarzeile))
+            mHonorarzeilen2009RifT = kHonorarzeilen2009RifT
         End Set
     End Property
 
@@ -676,12 +676,12 @@ Public Class honorartafel
         Get
             Return mHonorarsatzIndex
         End Get
-        Set(ByVal kHonorarsatz As Short)
-            mHonorarsatzIndex = kHonorarsatz
+        Set(ByVal kHonorarsatzIndex As Short)
+            mHonorarsatzIndex = kHonorarsatzIndex
             ' Indexes 0 and 7 both give the minimum rate. Indexes 2 and 4 use 0.3333 and 0.6666,
             ' so on a span of 3,000 index 2 adds 999.90 rather than 1,000. Any index outside 0 to
             ' 7 keeps the previous Honorarsatz.
-            Select Case kHonorarsatz
+            Select Case kHonorarsatzIndex
                 Case 0
                     Honorarsatz = 0
                 Case 1
@@ -780,11 +780,11 @@ Public Class honorartafel
     'Ermittelt die Gesamtbewertung der Leistungsphasen
     Public ReadOnly Property Gesamtbewertung() As Double
         Get
-            Dim myint As Double = 0
+            Dim summe As Double = 0
             For Each tmpPhase As leistungsphase In mLeistungsphasen
-                myint += tmpPhase.Bewertung
+                summe += tmpPhase.Bewertung
             Next tmpPhase
-            Gesamtbewertung = myint
+            Gesamtbewertung = summe
         End Get
     End Property
 
