@@ -260,8 +260,7 @@ Public Class protection
     End Function
 
     Public Function IsAdmin() As Boolean
-        Dim OK As Boolean = My.User.IsInRole(ApplicationServices.BuiltInRole.Administrator)
-        Return OK
+        Return My.User.IsInRole(ApplicationServices.BuiltInRole.Administrator)
     End Function
 
     Public Class Win32
